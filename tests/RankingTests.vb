@@ -15,7 +15,9 @@ Public Class RankingTests
         probe.Start()
         fPort = CType(probe.LocalEndpoint, IPEndPoint).Port
         probe.Stop()
-        Dim server As New Threading.Thread(Sub() SearchServer.SearchServer.Main({fPort.ToString(), "東京都"})) With {.IsBackground = True}
+        ' A local, as the server's thread must not wait for this type's initialization.
+        Dim args As String() = {fPort.ToString(), "東京都"}
+        Dim server As New Threading.Thread(Sub() SearchServer.SearchServer.Main(args)) With {.IsBackground = True}
         server.Start()
         Environment.SetEnvironmentVariable("http_proxy", "http://127.0.0.1:" & fPort)
         Environment.SetEnvironmentVariable("MONO_BROWSER_ENGINE", "webkit")

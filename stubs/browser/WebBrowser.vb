@@ -212,7 +212,7 @@ Namespace Mono.WebKit
             Dim form As HtmlNode = fCaller.fNode.AncestorsAndSelf("form").First()
             Dim fields = From field In form.Descendants("input")
                          Where field.GetAttributeValue("name", "") <> ""
-                         Select Uri.EscapeDataString(field.GetAttributeValue("name", "")) & "=" & Uri.EscapeDataString(field.GetAttributeValue("value", ""))
+                         Select Uri.EscapeDataString(field.GetAttributeValue("name", "")) & "=" & Uri.EscapeDataString(HtmlEntity.DeEntitize(field.GetAttributeValue("value", "")))
             fBrowser.Go(New Uri(fUrl, form.GetAttributeValue("action", "")).GetLeftPart(UriPartial.Path) & "?" & String.Join("&", fields))
             Return ""
         End Function
