@@ -4,7 +4,6 @@
 Public Class RankingTests
 
     Private Const Header As String = "キーワード,ヘッダー,右側面,フッター,一般検索,MEO,キーワード,ヘッダー,右側面,フッター,一般検索,MEO"
-    Private Shared fPort As Integer
 
     ''' <summary>
     ''' Starts the search server once, Yahoo's location 東京都, and points the process's proxy and
@@ -13,16 +12,16 @@ Public Class RankingTests
     Shared Sub New()
         Dim probe As New TcpListener(IPAddress.Loopback, 0)
         probe.Start()
-        fPort = CType(probe.LocalEndpoint, IPEndPoint).Port
+        Dim port As Integer = CType(probe.LocalEndpoint, IPEndPoint).Port
         probe.Stop()
         ' A local, as the server's thread must not wait for this type's initialization.
-        Dim args As String() = {fPort.ToString(), "東京都"}
+        Dim args As String() = {port.ToString(), "東京都"}
         Dim server As New Threading.Thread(Sub() SearchServer.SearchServer.Main(args)) With {.IsBackground = True}
         server.Start()
-        Environment.SetEnvironmentVariable("http_proxy", "http://127.0.0.1:" & fPort)
+        Environment.SetEnvironmentVariable("http_proxy", "http://127.0.0.1:" & port)
         Environment.SetEnvironmentVariable("MONO_BROWSER_ENGINE", "webkit")
         ' Waits until the server answers.
-        Using client As New WebClient With {.Proxy = New WebProxy("127.0.0.1", fPort)}
+        Using client As New WebClient With {.Proxy = New WebProxy("127.0.0.1", port)}
             For attempt As Integer = 1 To 50
                 Try
                     client.DownloadString("http://www.yahoo.co.jp/")
