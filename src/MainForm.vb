@@ -137,6 +137,8 @@ Public Class MainForm
 
 
         Me.Cursor = Cursors.WaitCursor
+        Button1.Enabled = False
+        Button3.Enabled = False
         If RadioButton1.Checked Then
             searchURL = "http://search.yahoo.co.jp/search?p="
             testURL = "http://www.yahoo.co.jp/"
@@ -170,16 +172,24 @@ Public Class MainForm
         Loop
 
         If RadioButton1.Checked Then
-            ' Yahoo's location is only checked, not set. On a mismatch the run stops and the
-            ' browser stays on the page so the user can change the location by hand.
+            ' Yahoo's location is only checked, not set. On a mismatch, or a page without the
+            ' location, the run stops and the browser stays on the page so the user can change the
+            ' location by hand.
             If setLocationYahoo(WebBrowser1.Document, LocationTextBox.Text) = False Then
                 Me.Cursor = Cursors.Arrow
+                Button1.Enabled = True
+                Button3.Enabled = True
                 Return
             End If
         Else
-            ' Writes the location into the first child of the form and submits it. The Boolean
-            ' result is not checked.
-            setLocationGoogle(WebBrowser1.Document, LocationTextBox.Text)
+            ' Writes the location into the first child of the form and submits it. A page without
+            ' the form stops the run, as on Yahoo.
+            If setLocationGoogle(WebBrowser1.Document, LocationTextBox.Text) = False Then
+                Me.Cursor = Cursors.Arrow
+                Button1.Enabled = True
+                Button3.Enabled = True
+                Return
+            End If
         End If
 
         Application.DoEvents()
@@ -209,7 +219,7 @@ Public Class MainForm
         For Each keywordObj In KeywordListBox.Items
 
             'check rank
-            WebBrowser1.Navigate(Uri.EscapeUriString(searchURL & keywordObj))
+            WebBrowser1.Navigate(searchURL & Uri.EscapeDataString(keywordObj))
             Application.DoEvents()
             Do While WebBrowser1.Tag = "loading"
                 Application.DoEvents()
@@ -234,6 +244,8 @@ Public Class MainForm
         Next
 
         Me.Cursor = Cursors.Arrow
+        Button1.Enabled = True
+        Button3.Enabled = True
 
         MsgBox("終了しました")
 
@@ -504,7 +516,7 @@ Public Class MainForm
     Private Function setLocationYahoo(ByVal context As HtmlDocument, ByVal locationstr As String) As Boolean
 
         Dim el As HtmlElement = context.GetElementById("pbwlocation")
-        If Not (InStr(el.InnerText, locationstr) > 0) Then
+        If el Is Nothing OrElse Not (InStr(el.InnerText, locationstr) > 0) Then
             MsgBox("現在地が異なります。このまま画面を操作し、設定してください。")
             Return False
         End If
@@ -513,6 +525,10 @@ Public Class MainForm
     End Function
     Private Function setLocationGoogle(ByVal context As HtmlDocument, ByVal locationstr As String) As Boolean
         Dim el As HtmlElement = context.GetElementById("change_location_form")
+        If el Is Nothing OrElse el.FirstChild Is Nothing Then
+            MsgBox("現在地が異なります。このまま画面を操作し、設定してください。")
+            Return False
+        End If
         el.FirstChild.SetAttribute("value", locationstr)
 
         el.InvokeMember("OnSubmit")
@@ -553,7 +569,7 @@ Public Class MainForm
                 cMaxKeyword = 5
         End Select
 
-        If Not My.Settings.ListFilename = "" Then
+        If Not My.Settings.ListFilename = "" AndAlso My.Computer.FileSystem.FileExists(My.Settings.ListFilename) Then
             OpenFileDialog1.FileName = My.Settings.ListFilename
             FileOpen(1, OpenFileDialog1.FileName, OpenMode.Input)
             cnt = 0

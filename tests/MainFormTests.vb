@@ -10,6 +10,12 @@ Public Class MainFormTests
             Assert.Equal(EvaluationTitle, form.Text)
             Assert.Equal({"一", "", "三", "四", "五"}, form.KeywordListBox.Items.Cast(Of String)())
         End Using
+        ' A saved list that is gone since is not read.
+        Fresh().ListFilename = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))
+        Using form As MainForm = Shown()
+            Assert.Equal(EvaluationTitle, form.Text)
+            Assert.Empty(form.KeywordListBox.Items)
+        End Using
     End Sub
 
     <Fact>

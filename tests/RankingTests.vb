@@ -10,10 +10,7 @@ Public Class RankingTests
     ''' browser engine at the stand-ins, as start.sh does.
     ''' </summary>
     Shared Sub New()
-        Dim probe As New TcpListener(IPAddress.Loopback, 0)
-        probe.Start()
-        Dim port As Integer = CType(probe.LocalEndpoint, IPEndPoint).Port
-        probe.Stop()
+        Dim port As Integer = FreePort()
         ' A local, as the server's thread must not wait for this type's initialization.
         Dim args As String() = {port.ToString(), "東京都"}
         Dim server As New Threading.Thread(Sub() SearchServer.SearchServer.Main(args)) With {.IsBackground = True}
@@ -32,6 +29,13 @@ Public Class RankingTests
             Next
         End Using
     End Sub
+
+    Private Shared Function FreePort() As Integer
+        Dim probe As New TcpListener(IPAddress.Loopback, 0)
+        probe.Start()
+        FreePort = CType(probe.LocalEndpoint, IPEndPoint).Port
+        probe.Stop()
+    End Function
 
     ''' <summary>
     ''' Runs a check with the keywords as the saved list, no wait, and a new output folder. Returns the
@@ -74,6 +78,22 @@ Public Class RankingTests
         Assert.Equal({"終了しました"}, result.Item1)
         Assert.Equal({"検索サイト:google　現在地:東京都", ",検索URL１:ramen-taro.example,,,,,検索URL２:ramen-hanako.example", Header,
                       "ラーメン,1,0,-1,2,1,ラーメン,0,1,-1,1,0"}, result.Item2)
+    End Sub
+
+    <Fact>
+    Public Sub RunStopsWhenTheEngineShowsNoLocation()
+        ' The engines cannot be reached, so the browser shows its error page in place of theirs.
+        Dim proxy As IWebProxy = WebRequest.DefaultWebProxy
+        WebRequest.DefaultWebProxy = New WebProxy("127.0.0.1", FreePort())
+        Try
+            For Each google As Boolean In {False, True}
+                Dim result = Check(google, "東京都", "ラーメン")
+                Assert.Equal({"現在地が異なります。このまま画面を操作し、設定してください。"}, result.Item1)
+                Assert.Null(result.Item2)
+            Next
+        Finally
+            WebRequest.DefaultWebProxy = proxy
+        End Try
     End Sub
 
     <Fact>

@@ -66,14 +66,22 @@ Namespace Mono.WebKit
         End Function
 
         ''' <summary>
-        ''' Loads an absolute URL on the caller's thread: LoadStarted, the page fetched, decoded by its
-        ''' charset (UTF-8 when none) and parsed, then LoadFinished.
+        ''' Loads an absolute URL on the caller's thread: LoadStarted, the page fetched (an error page when
+        ''' that fails), decoded by its charset (UTF-8 when none) and parsed, then LoadFinished.
         ''' </summary>
         Public Sub Go(url As String) Implements INavigation.Go
             fLoadStarted.Invoke(GetTransparentProxy(), New LoadStartedEventArgs(url, ""))
             Using client As New WebClient()
-                Dim data As Byte() = client.DownloadData(url)
-                Dim charset As Match = Regex.Match(client.ResponseHeaders("Content-Type") & "", "charset=([\w-]+)", RegexOptions.IgnoreCase)
+                Dim data As Byte()
+                Dim contentType As String = ""
+                Try
+                    data = client.DownloadData(url)
+                    contentType = client.ResponseHeaders("Content-Type")
+                Catch ex As WebException
+                    ' As a browser does, a page that cannot be loaded gives way to an error page.
+                    data = Encoding.UTF8.GetBytes("<html><body>" & WebUtility.HtmlEncode(ex.Message) & "</body></html>")
+                End Try
+                Dim charset As Match = Regex.Match(contentType & "", "charset=([\w-]+)", RegexOptions.IgnoreCase)
                 Dim page As New HtmlDocument()
                 page.LoadHtml(If(charset.Success, Encoding.GetEncoding(charset.Groups(1).Value), Encoding.UTF8).GetString(data))
                 fDocument = New Node(Me, New Uri(url), Nothing, page.DocumentNode)
