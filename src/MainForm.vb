@@ -269,107 +269,107 @@ Public Class MainForm
 
         '-------
 
-        Dim listing As HtmlElement = context.GetElementById("so1")
-        Dim listingS1 As Integer = 0
-        Dim listingS1_S1 As Integer = 0
+        Dim listingS1 As HtmlElement = context.GetElementById("so1")
+        Dim listS1Count As Integer = 0
+        Dim listS1Count_S As Integer = 0
 
-        Dim WebList As HtmlElement = context.GetElementById("so2")
-        Dim listingS2 As Integer = 0
-        Dim listingS2_S2 As Integer = 0
+        Dim listingS2 As HtmlElement = context.GetElementById("so2")
+        Dim listS2Count As Integer = 0
+        Dim listS2Count_S As Integer = 0
 
-        Dim idWebList As HtmlElement = context.GetElementById("so3")
-        Dim listingS3 As Integer = 0
-        Dim listingS3_S3 As Integer = 0
+        Dim listingS3 As HtmlElement = context.GetElementById("so3")
+        Dim listS3Count As Integer = 0
+        Dim listS3Count_S As Integer = 0
 
-        Dim meoC As Integer = 0
-        Dim meoC_Page2 As Integer = 0
-        Dim MEOList As HtmlElement = context.GetElementById("ws2m")
+        Dim webCount As Integer = 0
+        Dim webCount_S As Integer = 0
+        Dim listingWeb As HtmlElement = context.GetElementById("ws2m")
 
 
         '　検索結果解析
         cnt = 0
-        If Not (listing Is Nothing) Then
-            For Each element In listing.GetElementsByTagName("LI")
+        If Not (listingS1 Is Nothing) Then
+            For Each element In listingS1.GetElementsByTagName("LI")
                 cnt = cnt + 1
                 ' Rank rule shared by every block below: the 1-based position of the first LI
                 ' whose visible text contains the URL. It stays 0 when the section exists but
                 ' nothing matches, and becomes -1 when the section id is absent. InStr here is
                 ' case-sensitive and matches any substring.
-                If listingS1 = 0 And InStr(element.InnerText, url) > 0 Then
-                    listingS1 = cnt
+                If listS1Count = 0 And InStr(element.InnerText, url) > 0 Then
+                    listS1Count = cnt
                 End If
                 ' The second site is only searched when URL2 is non-empty, so an empty URL2 leaves
                 ' this rank at 0 (or -1 when the section is missing).
-                If listingS1_S1 = 0 And url2 <> "" And InStr(element.InnerText, url2) > 0 Then
-                    listingS1_S1 = cnt
+                If listS1Count_S = 0 And url2 <> "" And InStr(element.InnerText, url2) > 0 Then
+                    listS1Count_S = cnt
                 End If
             Next
         Else
-            listingS1 = -1
-            listingS1_S1 = -1
+            listS1Count = -1
+            listS1Count_S = -1
         End If
 
         cnt = 0
-        If Not (WebList Is Nothing) Then
-            For Each element In WebList.GetElementsByTagName("LI")
+        If Not (listingS2 Is Nothing) Then
+            For Each element In listingS2.GetElementsByTagName("LI")
                 cnt = cnt + 1
-                If listingS2 = 0 And InStr(element.InnerText, url) > 0 Then
-                    listingS2 = cnt
+                If listS2Count = 0 And InStr(element.InnerText, url) > 0 Then
+                    listS2Count = cnt
                 End If
-                If listingS2_S2 = 0 And url2 <> "" And InStr(element.InnerText, url2) > 0 Then
-                    listingS2_S2 = cnt
+                If listS2Count_S = 0 And url2 <> "" And InStr(element.InnerText, url2) > 0 Then
+                    listS2Count_S = cnt
                 End If
             Next
         Else
-            listingS2 = -1
-            listingS2_S2 = -1
+            listS2Count = -1
+            listS2Count_S = -1
         End If
 
         cnt = 0
-        If Not (idWebList Is Nothing) Then
-            For Each element In idWebList.GetElementsByTagName("LI")
+        If Not (listingS3 Is Nothing) Then
+            For Each element In listingS3.GetElementsByTagName("LI")
                 cnt = cnt + 1
-                If listingS3 = 0 And InStr(element.InnerText, url) > 0 Then
-                    listingS3 = cnt
+                If listS3Count = 0 And InStr(element.InnerText, url) > 0 Then
+                    listS3Count = cnt
                 End If
-                If listingS3_S3 = 0 And url2 <> "" And InStr(element.InnerText, url2) > 0 Then
-                    listingS3_S3 = cnt
+                If listS3Count_S = 0 And url2 <> "" And InStr(element.InnerText, url2) > 0 Then
+                    listS3Count_S = cnt
                 End If
             Next
         Else
-            listingS3 = -1
-            listingS3_S3 = -1
+            listS3Count = -1
+            listS3Count_S = -1
         End If
 
         cnt = 0
-        If Not (MEOList Is Nothing) Then
-            For Each element In MEOList.GetElementsByTagName("LI")
+        If Not (listingWeb Is Nothing) Then
+            For Each element In listingWeb.GetElementsByTagName("LI")
                 cnt = cnt + 1
-                If meoC = 0 And InStr(element.InnerText, url) > 0 Then
-                    meoC = cnt
+                If webCount = 0 And InStr(element.InnerText, url) > 0 Then
+                    webCount = cnt
                 End If
-                If meoC_Page2 = 0 And url2 <> "" And InStr(element.InnerText, url2) > 0 Then
-                    meoC_Page2 = cnt
+                If webCount_S = 0 And url2 <> "" And InStr(element.InnerText, url2) > 0 Then
+                    webCount_S = cnt
                 End If
             Next
         Else
-            meoC = -1
-            meoC_Page2 = -1
+            webCount = -1
+            webCount_S = -1
         End If
 
-        rankS1 = listingS1
-        rankS2 = listingS2
-        rankS3 = listingS3
+        rankS1 = listS1Count
+        rankS2 = listS2Count
+        rankS3 = listS3Count
 
-        rankweb = meoC
+        rankweb = webCount
         ' Yahoo results report no separate map rank, so this column is always 0.
         rankmeo = 0
 
-        rank2S1 = listingS1_S1
-        rank2S2 = listingS2_S2
-        rank2S3 = listingS3_S3
+        rank2S1 = listS1Count_S
+        rank2S2 = listS2Count_S
+        rank2S3 = listS3Count_S
 
-        rank2web = meoC_Page2
+        rank2web = webCount_S
         rank2meo = 0
 
         Return True
